@@ -44,6 +44,10 @@ namespace rdpObjects
         private static string DbUserName = ConfigurationManager.AppSettings["DbUser"];
         private static string DbPassword = ConfigurationManager.AppSettings["DBPassword"];
         /// <summary>
+        /// The server checkDB_Conn switches to when the primary cannot be reached.
+        /// </summary>
+        private static string BackupServer = ConfigurationManager.AppSettings["DbBackupServer"] ?? "203.0.113.10";
+        /// <summary>
         /// Static and never reset, so this method sends at most one alert per process. The query
         /// methods send one on every failure.
         /// </summary>
@@ -82,7 +86,7 @@ namespace rdpObjects
                     case 1042:
                         // unable to reach host
                         // set database to the backup
-                        Server = "203.0.113.10";
+                        Server = BackupServer;
                         Database = "backup_mdServices";
                         DbUserName = "backup_mdserv";
                         DbPassword = "<db-password>";
@@ -96,7 +100,7 @@ namespace rdpObjects
                     case 0:
                         // unable to reach host
                         // set database to the backup
-                        Server = "203.0.113.10";
+                        Server = BackupServer;
                         Database = "backup_mdServices";
                         DbUserName = "backup_mdserv";
                         DbPassword = "<db-password>";
@@ -151,7 +155,6 @@ namespace rdpObjects
                 cred.UserName = "noreply@alerts.example";
                 cred.Password = CommonEmail.CommonEmail.NoReply;
 
-                stclient.UseDefaultCredentials = true;
                 stclient.Credentials = cred;
                 stclient.Port = 587;
                 stclient.Send(stmsg);
