@@ -45,7 +45,8 @@ Friend Module TestSupport
 
     Private Sub DialogTimer_Tick(sender As Object, e As EventArgs) Handles DialogTimer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Modal OrElse f.IsDisposed Then Continue For
+            ' A closed form can stay listed for a while; only those on screen are answered.
+            If Not f.Modal OrElse f.IsDisposed OrElse Not f.Visible Then Continue For
             Dim isBox = f.GetType().Name = "MessageBoxForm"
             If isBox AndAlso Not Boxes.Contains(MessageText(f)) Then Boxes.Add(MessageText(f))
             If Answer IsNot Nothing AndAlso Answer(f) Then Continue For
@@ -70,6 +71,9 @@ Friend Module TestSupport
     Friend Function StartMain(Optional setUp As Action = Nothing) As WindowsApplication1.frmMain
         CloseAll()
         Boxes.Clear()
+        ' IsConnectedToInternet leaves its probe's response open, once per start; the default
+        ' limit of two connections a host would stall the third start in this process.
+        Net.ServicePointManager.DefaultConnectionLimit = 100
         Dim settings = WindowsApplication1.My.MySettings.Default
         settings.Reset()
         settings.EmailAddress = "user@example.com"
