@@ -71,9 +71,6 @@ Friend Module TestSupport
     Friend Function StartMain(Optional setUp As Action = Nothing) As WindowsApplication1.frmMain
         CloseAll()
         Boxes.Clear()
-        ' IsConnectedToInternet leaves its probe's response open, once per start; the default
-        ' limit of two connections a host would stall the third start in this process.
-        Net.ServicePointManager.DefaultConnectionLimit = 100
         Dim settings = WindowsApplication1.My.MySettings.Default
         settings.Reset()
         settings.EmailAddress = "user@example.com"
