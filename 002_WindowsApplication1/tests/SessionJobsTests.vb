@@ -5,14 +5,11 @@ Public Class SessionJobsTests
     Private ReadOnly Seen As New List(Of String)
 
     Public Sub New()
-        ' The default settings dialog is only hidden when closed; each test gets a new one.
-        WindowsApplication1.My.MyProject.Forms.frmSettings = Nothing
         StoreLogin("auto_galsavel_user@example.com", "secret")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         CloseAll()
-        WindowsApplication1.My.MyProject.Forms.frmSettings = Nothing
     End Sub
 
     Private Shared Sub StoreLogin(target As String, password As String)

@@ -125,7 +125,7 @@ Public Class StartupJobsTests
 
     <Fact>
     Sub SettingsUpgradeIsMarkedAndSaved()
-        StartMain()
+        StartMain(Saved(Sub() settings.hasBeenUpgraded = False))
         Assert.True(PumpUntil(Function() settings.hasBeenUpgraded))
         settings.Reload()
         Assert.True(settings.hasBeenUpgraded)

@@ -10,6 +10,9 @@ Friend Module TestSupport
     ''' <summary>Texts of the message boxes seen since the last StartMain, in order.</summary>
     Friend ReadOnly Boxes As New List(Of String)
 
+    ''' <summary>Every message box seen, so that one still closing is not counted again later.</summary>
+    Private ReadOnly SeenBoxes As New HashSet(Of Form)
+
     ''' <summary>
     ''' Set by a test to answer a dialog itself; it returns True when it did. Message boxes that it
     ''' leaves are closed with OK (No for Yes/No), other dialogs are closed.
@@ -17,6 +20,8 @@ Friend Module TestSupport
     Friend Answer As Func(Of Form, Boolean)
 
     Private WithEvents DialogTimer As New Timer With {.Interval = 100}
+
+    Private LastMain As WindowsApplication1.frmMain
 
     ''' <summary>Runs a statement with parameters @p0, @p1… through the SQL Server stand-in.</summary>
     Friend Function Sql(statement As String, ParamArray values() As Object) As Object
@@ -48,7 +53,7 @@ Friend Module TestSupport
             ' A closed form can stay listed for a while; only those on screen are answered.
             If Not f.Modal OrElse f.IsDisposed OrElse Not f.Visible Then Continue For
             Dim isBox = f.GetType().Name = "MessageBoxForm"
-            If isBox AndAlso Not Boxes.Contains(MessageText(f)) Then Boxes.Add(MessageText(f))
+            If isBox AndAlso SeenBoxes.Add(f) Then Boxes.Add(MessageText(f))
             If Answer IsNot Nothing AndAlso Answer(f) Then Continue For
             f.DialogResult = If(isBox AndAlso f.Controls.OfType(Of Button)().Any(Function(b) b.Text.Contains("No")), DialogResult.No, DialogResult.OK)
         Next
@@ -65,7 +70,7 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Resets the saved settings to a returning user, then shows the main form as the program
+    ''' Resets the saved settings to a returning user whose settings are upgraded, then shows the main form as the program
     ''' creates it (the default instance), with the dialogs answered.
     ''' </summary>
     Friend Function StartMain(Optional setUp As Action = Nothing) As WindowsApplication1.frmMain
@@ -76,10 +81,14 @@ Friend Module TestSupport
         settings.EmailAddress = "user@example.com"
         settings.Version = "1.0.0.0"
         settings.HasSetPrivacy = True
+        ' Mono's Upgrade empties the settings when it finds no earlier version; only the upgrade
+        ' test lets it run.
+        settings.hasBeenUpgraded = True
         settings.Save()
         setUp?.Invoke()
         DialogTimer.Start()
         Dim main = WindowsApplication1.My.MyProject.Forms.frmMain
+        LastMain = main
         main.Show()
         Return main
     End Function
@@ -92,6 +101,12 @@ Friend Module TestSupport
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Close()
         Next
+        ' The update timeout timer is not among the form's components, so it outlives the form and
+        ' would run the start-up again on a form closed before its update answer came.
+        If LastMain IsNot Nothing Then CType(GetType(WindowsApplication1.frmMain).GetProperty("timeoutTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(LastMain), Timer).Stop()
+        ' A hidden default form is not always listed; each start gets new default instances.
+        WindowsApplication1.My.MyProject.Forms.frmMain = Nothing
+        WindowsApplication1.My.MyProject.Forms.frmSettings = Nothing
         GetType(AutoUpdaterDotNET.AutoUpdater).GetField("CheckForUpdateEventEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
         Answer = Nothing
         DialogTimer.Stop()
