@@ -131,6 +131,17 @@ Public Class StartupJobsTests
         Assert.True(settings.hasBeenUpgraded)
     End Sub
 
+    ''' <summary>Answers the consent dialog with the given choice, then OK.</summary>
+    Private Shared Function Choose(choice As Func(Of WindowsApplication1.PrivacyDialog, RadioButton)) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim dialog = TryCast(f, WindowsApplication1.PrivacyDialog)
+                   If dialog Is Nothing Then Return False
+                   choice(dialog).Checked = True
+                   dialog.OK_Button.PerformClick()
+                   Return True
+               End Function
+    End Function
+
     <Fact>
     Sub ConsentDialogSavesChoiceAndDeclineDeletesStoredAnalytics()
         Const uid = "consent-test-uid"
@@ -141,13 +152,7 @@ Public Class StartupJobsTests
                                 settings.SendAnalytics = False
                                 settings.Uid = uid
                             End Sub))
-            Answer = Function(f)
-                         Dim dialog = TryCast(f, WindowsApplication1.PrivacyDialog)
-                         If dialog Is Nothing Then Return False
-                         dialog.RatioButtonAccept.Checked = True
-                         dialog.OK_Button.PerformClick()
-                         Return True
-                     End Function
+            Answer = Choose(Function(dialog) dialog.RatioButtonAccept)
             Assert.True(PumpUntil(Function() Sql("SELECT COUNT(*) FROM analytics WHERE uid = @p0", uid) = 1))
             settings.Reload()
             Assert.True(settings.SendAnalytics)
@@ -159,13 +164,7 @@ Public Class StartupJobsTests
                                 settings.HasSetPrivacy = False
                                 settings.Uid = uid
                             End Sub))
-            Answer = Function(f)
-                         Dim dialog = TryCast(f, WindowsApplication1.PrivacyDialog)
-                         If dialog Is Nothing Then Return False
-                         dialog.RadioButtonDecline.Checked = True
-                         dialog.OK_Button.PerformClick()
-                         Return True
-                     End Function
+            Answer = Choose(Function(dialog) dialog.RadioButtonDecline)
             Assert.True(PumpUntil(Function() Logged(n, "DELETE https://core.contoso-catalog.example/AnalyticsApi/Analytics/" & uid & " -> 200")))
             Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM analytics WHERE uid = @p0", uid)))
             settings.Reload()
