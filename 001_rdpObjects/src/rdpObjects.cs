@@ -44,9 +44,11 @@ namespace rdpObjects
         private static string DbUserName = ConfigurationManager.AppSettings["DbUser"];
         private static string DbPassword = ConfigurationManager.AppSettings["DBPassword"];
         /// <summary>
-        /// The server checkDB_Conn switches to when the primary cannot be reached.
+        /// The server checkDB_Conn switches to when the primary cannot be reached, and its login.
         /// </summary>
         private static string BackupServer = ConfigurationManager.AppSettings["DbBackupServer"] ?? "203.0.113.10";
+        private static string BackupUserName = ConfigurationManager.AppSettings["DbBackupUser"];
+        private static string BackupPassword = ConfigurationManager.AppSettings["DbBackupPassword"];
         /// <summary>
         /// Static and never reset, so this method sends at most one alert per process. The query
         /// methods send one on every failure.
@@ -88,8 +90,8 @@ namespace rdpObjects
                         // set database to the backup
                         Server = BackupServer;
                         Database = "backup_mdServices";
-                        DbUserName = "backup_mdserv";
-                        DbPassword = "<db-password>";
+                        DbUserName = BackupUserName;
+                        DbPassword = BackupPassword;
                         if (!alertSent)
                         {
                             SendErrorAlert("DB Can't Reach Host (AutoLaunch)");
@@ -102,8 +104,8 @@ namespace rdpObjects
                         // set database to the backup
                         Server = BackupServer;
                         Database = "backup_mdServices";
-                        DbUserName = "backup_mdserv";
-                        DbPassword = "<db-password>";
+                        DbUserName = BackupUserName;
+                        DbPassword = BackupPassword;
                         if (!alertSent)
                         {
                             SendErrorAlert("DB Can't Reach Host (AutoLaunch)");

@@ -56,6 +56,7 @@ public class RdpHelperTests
             Assert.False(rdpHelper.checkDB_Conn());
             Assert.Equal(alerts + 1, MailsWith("DB Can't Reach Host (AutoLaunch)").Length);
             Assert.Equal("127.0.0.2", server.GetValue(null));
+            Assert.Equal("backup-stand-in", typeof(rdpHelper).GetField("DbPassword", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null));
             Assert.True(rdpHelper.checkDB_Conn());
         }
         finally
