@@ -1,7 +1,7 @@
 -- Seed data for the local server stand-ins (stubs/servers): one SQLite database serves the web
 -- services, the SQL Server stand-in (TDS) and the mail of the password service alike.
 
--- users per table suffix (GET /ecatuserapi/api/login and /api/password)
+-- users per table suffix (POST /ecatuserapi/api/login, GET /api/password)
 CREATE TABLE users (suffix NVARCHAR(50), email NVARCHAR(200), password NVARCHAR(200));
 INSERT INTO users VALUES ('_ma', 'user@example.com', 'secret');
 

@@ -10,14 +10,19 @@ Module Utilities
 
     Public Function CheckLogin(databaseTableSuffix As String, email As String, password As String) As Boolean
         Try
-            Dim parameters = "?tableSuffix=" & HttpUtility.UrlEncode(databaseTableSuffix) & "&userName=" & HttpUtility.UrlEncode(email) + "&password=" + HttpUtility.UrlEncode(password)
-            Dim url As New Uri(apiAddress & "/api/login" & parameters)
+            ' The login goes in the request body, so the password stays out of the URL.
+            Dim parameters = "tableSuffix=" & HttpUtility.UrlEncode(databaseTableSuffix) & "&userName=" & HttpUtility.UrlEncode(email) + "&password=" + HttpUtility.UrlEncode(password)
+            Dim url As New Uri(apiAddress & "/api/login")
             Dim request As HttpWebRequest = DirectCast(WebRequest.Create(url), HttpWebRequest)
-            request.Method = "GET"
+            request.Method = "POST"
+            request.ContentType = "application/x-www-form-urlencoded"
             Dim dataStream As Stream = Nothing
             Dim reader As StreamReader = Nothing
 
             Try
+                Using body As New StreamWriter(request.GetRequestStream())
+                    body.Write(parameters)
+                End Using
                 Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
                 dataStream = response.GetResponseStream()
                 reader = New StreamReader(dataStream)

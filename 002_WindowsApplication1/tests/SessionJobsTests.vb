@@ -107,9 +107,12 @@ Public Class SessionJobsTests
 
     <Fact>
     Sub CountdownLaunchChecksTheStoredLogin()
+        Dim n = Requests().Length
         Dim main = StartMain()
         Assert.True(Launched(main))
         Assert.Contains("Arguments: user@example.com secret Auto" & vbCrLf, RemoteSession())
+        ' The login check carries the password in its body, not in the logged URL.
+        Assert.DoesNotContain(Requests().Skip(n), Function(l) l.Contains("secret"))
         Assert.Empty(Boxes)
 
         ' The user store no longer takes the stored password.

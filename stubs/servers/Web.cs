@@ -52,11 +52,12 @@ static class Web
         var path = request.Path.Value ?? "/";
         var route = request.Method.ToUpperInvariant() + " " + path.ToLowerInvariant();
         using var db = Program.Open();
-        if (route == "GET /ecatuserapi/api/login")
+        if (route == "POST /ecatuserapi/api/login")
         {
-            var user = Row(db, "SELECT password FROM users WHERE suffix = $suffix AND email = $email", query["tableSuffix"], query["userName"]);
+            var form = await request.ReadFormAsync();
+            var user = Row(db, "SELECT password FROM users WHERE suffix = $suffix AND email = $email", form["tableSuffix"], form["userName"]);
             // LogInResponses: LoggedOk 0, BadUser 1, BadPassword 3
-            await Json(response, new { LogInResult = user == null ? 1 : Equals(user[0], (string)query["password"]) ? 0 : 3 });
+            await Json(response, new { LogInResult = user == null ? 1 : Equals(user[0], (string)form["password"]) ? 0 : 3 });
         }
         else if (route == "GET /ecatuserapi/api/password")
         {
