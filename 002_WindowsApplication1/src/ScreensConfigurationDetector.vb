@@ -18,7 +18,7 @@ Module ScreensConfigurationDetector
         Context_UnawareGdiScaled = -5
     End Enum
     <DllImport("user32.dll", SetLastError:=True)>
-    Private Function SetProcessDpiAwarenessContext(ByVal value As ContextDPIAwareness) As Integer
+    Private Function SetProcessDpiAwarenessContext(ByVal value As IntPtr) As Integer
     End Function
 
     Enum PROCESS_DPI_AWARENESS
@@ -49,14 +49,14 @@ Module ScreensConfigurationDetector
             ' OSVersion reports 6.2 on Windows 8.1 and later unless the app manifest declares
             ' them.
             If osVersion.Major > 6 Then
-                SetProcessDpiAwarenessContext(ContextDPIAwareness.Context_UnawareGdiScaled)
+                SetProcessDpiAwarenessContext(New IntPtr(ContextDPIAwareness.Context_UnawareGdiScaled))
             ElseIf osVersion.Major = 6 And osVersion.Minor = 3 Then
                 SetProcessDpiAwareness(PROCESS_DPI_AWARENESS.PROCESS_DPI_UNAWARE)
             End If
         Else
             If osVersion.Major > 6 Then
 
-                SetProcessDpiAwarenessContext(ContextDPIAwareness.Context_PerMonitorAwareV2)
+                SetProcessDpiAwarenessContext(New IntPtr(ContextDPIAwareness.Context_PerMonitorAwareV2))
             ElseIf osVersion.Major = 6 And osVersion.Minor = 3 Then
 
                 SetProcessDpiAwareness(PROCESS_DPI_AWARENESS.PROCESS_PER_MONITOR_DPI_AWARE)
