@@ -1240,7 +1240,7 @@ Partial Public Class frmMain
 
             Else
                 rc.AdvancedSettings8.AuthenticationLevel = 2UI
-                rc.AdvancedSettings8.ClearTextPassword = farmPassword
+                rc.AdvancedSettings8.ClearTextPassword = serverPassword
                 rc.Server = serverAddress
             End If
 

@@ -145,6 +145,7 @@ Public Class SessionJobsTests
             main = StartMain()
             Assert.True(Launched(main))
             Assert.StartsWith("Server: rdp.remote-apps.example" & vbCrLf, RemoteSession())
+            Assert.Equal("md-secret", main.Controls.OfType(Of AxMSTSCLib.AxMsRdpClient9NotSafeForScripting)().Last().AdvancedSettings8.ClearTextPassword)
 
             ' A row with no server can't be launched.
             Sql("UPDATE md_pw SET md_server = '' WHERE distributor = 'GALSAVEL__auto_galsavel'")
