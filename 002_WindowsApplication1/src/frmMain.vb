@@ -162,6 +162,8 @@ Partial Public Class frmMain
 
     Private Sub TimeoutTimer_Tick(sender As Object, e As EventArgs) Handles timeoutTimer.Tick
         lblCountDown.Text = "Timeout checking for updates"
+        ' A late answer from the update check must not run the startup a second time.
+        RemoveHandler AutoUpdater.CheckForUpdateEvent, AddressOf AutoUpdaterOnCheckForUpdateEvent
         AutoUpdaterOnCheckForUpdateEvent(New AutoUpdaterDotNET.UpdateInfoEventArgs With {.IsUpdateAvailable = False})
     End Sub
 

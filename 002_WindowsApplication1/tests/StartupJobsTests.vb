@@ -97,9 +97,10 @@ Public Class StartupJobsTests
             Dim main = StartMain()
             Assert.True(PumpUntil(Function() main.lblCountDown.Text = "Timeout checking for updates", 12))
             Assert.True(PumpUntil(Function() Logged(n, "/rdpsettings/api/rdpsettings")))
-            ' The late answer is let through here so that it lands in this test's part of the log.
-            CloseAll()
+            ' The late answer does not run the start-up a second time.
             Assert.True(PumpUntil(Function() Logged(n, "/xml/updates/auto_galsavel.xml -> 200"), 5))
+            PumpUntil(Function() False, 1)
+            Assert.Equal(1, Requests().Skip(n).Count(Function(l) l.Contains("/rdpsettings/api/rdpsettings")))
         Finally
             Sql("UPDATE updates SET delay_ms = 0 WHERE distributor = 'auto_galsavel'")
         End Try
