@@ -1599,40 +1599,46 @@ Partial Public Class frmMain
         Try
 
             reqGoogle.Timeout = 10000
-            Dim resp = reqGoogle.GetResponseAsync.Result
-            If CType(resp, HttpWebResponse).StatusDescription = "OK" Then
-                Return True
-            End If
+            Using resp = reqGoogle.GetResponseAsync.Result
+                If CType(resp, HttpWebResponse).StatusDescription = "OK" Then
+                    Return True
+                End If
+            End Using
 
             reqMs.Timeout = 10000
-            Dim resp2 = reqMs.GetResponseAsync.Result
-            If CType(resp2, HttpWebResponse).StatusDescription = "OK" Then
-                Return True
-            End If
+            Using resp2 = reqMs.GetResponseAsync.Result
+                If CType(resp2, HttpWebResponse).StatusDescription = "OK" Then
+                    Return True
+                End If
+            End Using
 
             reqWiki.Timeout = 10000
-            Dim resp3 = reqWiki.GetResponseAsync.Result
-            If CType(resp3, HttpWebResponse).StatusDescription = "OK" Then
-                Return True
-            End If
+            Using resp3 = reqWiki.GetResponseAsync.Result
+                If CType(resp3, HttpWebResponse).StatusDescription = "OK" Then
+                    Return True
+                End If
+            End Using
 
             reqYahoo.Timeout = 10000
-            Dim resp4 = reqYahoo.GetResponseAsync.Result
-            If CType(resp4, HttpWebResponse).StatusDescription = "OK" Then
-                Return True
-            End If
+            Using resp4 = reqYahoo.GetResponseAsync.Result
+                If CType(resp4, HttpWebResponse).StatusDescription = "OK" Then
+                    Return True
+                End If
+            End Using
 
             req1_1_1_1.Timeout = 10000
-            Dim resp5 = req1_1_1_1.GetResponseAsync.Result
-            If CType(resp5, HttpWebResponse).StatusDescription = "OK" Then
-                Return True
-            End If
+            Using resp5 = req1_1_1_1.GetResponseAsync.Result
+                If CType(resp5, HttpWebResponse).StatusDescription = "OK" Then
+                    Return True
+                End If
+            End Using
 
             reqHostIp.Timeout = 10000
-            Dim resp6 = reqHostIp.GetResponseAsync.Result
-            If CType(resp6, HttpWebResponse).StatusDescription = "OK" Then
-                Return True
-            End If
+            Using resp6 = reqHostIp.GetResponseAsync.Result
+                If CType(resp6, HttpWebResponse).StatusDescription = "OK" Then
+                    Return True
+                End If
+            End Using
 
             Return False
         Catch
