@@ -70,7 +70,7 @@ Module Utilities
             tcpListener.Stop()
             Return False
         Catch ex As SocketException
-            If ex.Message.Contains("An attempt was made to access a socket in a way forbidden by its access permissions") = True Then
+            If ex.SocketErrorCode = SocketError.AccessDenied Then
                 Return False
             Else
                 Return True

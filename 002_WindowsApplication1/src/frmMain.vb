@@ -222,6 +222,7 @@ Partial Public Class frmMain
             Timer2.Stop()
             MessageBox.Show("There was an issue retreiving AutoLauncher settings from the server. Please check your internet connection and try again.", "AutoLauncher settings retrieval failed.", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Application.Exit()
+            Exit Sub
         End Try
         startTime = Now()
 
@@ -1443,10 +1444,11 @@ Partial Public Class frmMain
 
             Catch ex As Exception
 
-                ' An exception while loading the credential or checking the login only stops the
-                ' countdown. Nothing is shown and the form waits for the user.
+                ' An exception while loading the credential or checking the login stops the
+                ' countdown and is shown; the form then waits for the user.
                 Timer1.Stop()
                 Timer2.Stop()
+                MessageBox.Show("Error launching.  Please check your connection and try again.")
             End Try
         Finally
             ' Both timers are stopped on every path, so Timer1 acts as a one-shot. It fires once,

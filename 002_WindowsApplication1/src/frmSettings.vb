@@ -125,6 +125,7 @@ Public Class frmSettings
                         MessageBox.Show("The email address entered has not been registered.  Please try a new email address or register for a new account.")
                 End Select
             Catch ex As Exception
+                MessageBox.Show("There was a problem retrieving your password.  Please check your connection and try again.")
             Finally
                 If resStream IsNot Nothing Then
                     resStream.Close()
