@@ -29,13 +29,13 @@ Partial Class PrivacyDialog
         Me.ButtonPrivacy = New Telerik.WinControls.UI.RadButton()
         Me.RadioButtonDecline = New Telerik.WinControls.UI.RadRadioButton()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
-        Me.RatioButtonAccept = New Telerik.WinControls.UI.RadRadioButton()
+        Me.RadioButtonAccept = New Telerik.WinControls.UI.RadRadioButton()
         Me.TableLayoutPanel1.SuspendLayout()
         CType(Me.LabelPrivacy, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ButtonPrivacy, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RadioButtonDecline, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TableLayoutPanel2.SuspendLayout()
-        CType(Me.RatioButtonAccept, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.RadioButtonAccept, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -101,7 +101,7 @@ Partial Class PrivacyDialog
         Me.TableLayoutPanel2.ColumnCount = 2
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 150.0!))
-        Me.TableLayoutPanel2.Controls.Add(Me.RatioButtonAccept, 0, 0)
+        Me.TableLayoutPanel2.Controls.Add(Me.RadioButtonAccept, 0, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.RadioButtonDecline, 1, 0)
         Me.TableLayoutPanel2.Location = New System.Drawing.Point(12, 98)
         Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
@@ -110,15 +110,15 @@ Partial Class PrivacyDialog
         Me.TableLayoutPanel2.Size = New System.Drawing.Size(249, 24)
         Me.TableLayoutPanel2.TabIndex = 4
         '
-        'RatioButtonAccept
+        'RadioButtonAccept
         '
-        Me.RatioButtonAccept.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.RatioButtonAccept.Location = New System.Drawing.Point(3, 3)
-        Me.RatioButtonAccept.Name = "RatioButtonAccept"
-        Me.RatioButtonAccept.Size = New System.Drawing.Size(93, 18)
-        Me.RatioButtonAccept.TabIndex = 0
-        Me.RatioButtonAccept.TabStop = False
-        Me.RatioButtonAccept.Text = "Send Analytics"
+        Me.RadioButtonAccept.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.RadioButtonAccept.Location = New System.Drawing.Point(3, 3)
+        Me.RadioButtonAccept.Name = "RadioButtonAccept"
+        Me.RadioButtonAccept.Size = New System.Drawing.Size(93, 18)
+        Me.RadioButtonAccept.TabIndex = 0
+        Me.RadioButtonAccept.TabStop = False
+        Me.RadioButtonAccept.Text = "Send Analytics"
         '
         'PrivacyDialog
         '
@@ -149,7 +149,7 @@ Partial Class PrivacyDialog
         CType(Me.RadioButtonDecline, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TableLayoutPanel2.ResumeLayout(False)
         Me.TableLayoutPanel2.PerformLayout()
-        CType(Me.RatioButtonAccept, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RadioButtonAccept, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -163,5 +163,5 @@ Partial Class PrivacyDialog
     Friend WithEvents ButtonPrivacy As Telerik.WinControls.UI.RadButton
     Friend WithEvents RadioButtonDecline As Telerik.WinControls.UI.RadRadioButton
     Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
-    Friend WithEvents RatioButtonAccept As Telerik.WinControls.UI.RadRadioButton
+    Friend WithEvents RadioButtonAccept As Telerik.WinControls.UI.RadRadioButton
 End Class

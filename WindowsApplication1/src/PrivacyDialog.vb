@@ -6,7 +6,7 @@ Public Class PrivacyDialog
         Dim v = My.Settings.SendAnalytics
         ' Checking Accept fires its toggle handler, which saves the same value again.
         If v Then
-            RatioButtonAccept.CheckState = CheckState.Checked
+            RadioButtonAccept.CheckState = CheckState.Checked
         Else
             RadioButtonDecline.CheckState = CheckState.Checked
         End If
@@ -30,7 +30,7 @@ Public Class PrivacyDialog
     ''' <summary>
     ''' Only Accept is handled; checking Decline turns Accept off, so both choices arrive here.
     ''' </summary>
-    Private Async Sub RatioButtonAccept_ToggleStateChanged(sender As Object, args As Telerik.WinControls.UI.StateChangedEventArgs) Handles RatioButtonAccept.ToggleStateChanged
+    Private Async Sub RadioButtonAccept_ToggleStateChanged(sender As Object, args As Telerik.WinControls.UI.StateChangedEventArgs) Handles RadioButtonAccept.ToggleStateChanged
 
 
         If args.ToggleState = Telerik.WinControls.Enumerations.ToggleState.On Then

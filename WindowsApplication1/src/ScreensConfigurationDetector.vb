@@ -43,9 +43,9 @@ Module ScreensConfigurationDetector
     ''' first; failed calls are ignored and leave the default.
     ''' </summary>
     Public Sub SetDpiByScreens()
-        Dim bIsMultiScreen As IntPtr = GetSystemMetrics(80)
+        Dim monitorCount As IntPtr = GetSystemMetrics(80)
         ' Only exactly one monitor takes this branch; zero or several take the other.
-        If bIsMultiScreen = 1 Then
+        If monitorCount = 1 Then
             ' OSVersion reports 6.2 on Windows 8.1 and later unless the app manifest declares
             ' them.
             If osVersion.Major > 6 Then

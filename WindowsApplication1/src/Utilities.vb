@@ -28,9 +28,9 @@ Module Utilities
                 reader = New StreamReader(dataStream)
                 Dim responseFromServer As String = reader.ReadToEnd()
                 Dim js As New JavaScriptSerializer()
-                Dim response2 As LogInResponse = js.Deserialize(Of LogInResponse)(responseFromServer)
+                Dim loginResponse As LogInResponse = js.Deserialize(Of LogInResponse)(responseFromServer)
 
-                Select Case response2.LogInResult
+                Select Case loginResponse.LogInResult
                     Case LogInResponses.LoggedOk
                         Return True
                     Case LogInResponses.BadUser

@@ -1273,7 +1273,7 @@ Partial Public Class frmMain
 
             rc.Connect()
 
-        Catch Envex As System.ArgumentException
+        Catch ex As System.ArgumentException
             Timer1.Stop()
             Timer2.Stop()
             MessageBox.Show("The AutoLauncher settings are invalid and we cannot launch the program. If this is a new distributor, we may still be setting up your AutoLauncher. If the problem persists, please contact Northwind Software support at: " & UserUtilities.SupportPhoneNumber, "Unable to launch program", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1297,7 +1297,7 @@ Partial Public Class frmMain
                 Try
                     tmFirstLaunch.Stop()
                     tmFirstLaunch.Enabled = False
-                Catch Exception As Exception
+                Catch ex As Exception
 
                 End Try
 

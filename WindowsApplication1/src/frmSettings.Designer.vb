@@ -29,7 +29,7 @@ Partial Class frmSettings
         Dim RadListDataItem3 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
         Me.pbLogo = New System.Windows.Forms.PictureBox()
         Me.RadFormConverter1 = New Telerik.WinControls.UI.RadFormConverter()
-        Me.eler = New Telerik.WinControls.RadThemeManager()
+        Me.RadThemeManager1 = New Telerik.WinControls.RadThemeManager()
         Me.btnCancel = New Telerik.WinControls.UI.RadButton()
         Me.btnSave = New Telerik.WinControls.UI.RadButton()
         Me.RadLabel2 = New Telerik.WinControls.UI.RadLabel()
@@ -330,7 +330,7 @@ Partial Class frmSettings
 
     Friend WithEvents pbLogo As PictureBox
     Friend WithEvents RadFormConverter1 As Telerik.WinControls.UI.RadFormConverter
-    Friend WithEvents eler As Telerik.WinControls.RadThemeManager
+    Friend WithEvents RadThemeManager1 As Telerik.WinControls.RadThemeManager
     Friend WithEvents btnCancel As Telerik.WinControls.UI.RadButton
     Friend WithEvents btnSave As Telerik.WinControls.UI.RadButton
     Friend WithEvents RadLabel2 As Telerik.WinControls.UI.RadLabel

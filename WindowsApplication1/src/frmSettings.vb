@@ -56,7 +56,7 @@ Public Class frmSettings
         Application.Exit()
     End Sub
 
-    Private Sub chkShowPassword_CheckedChanged(sender As Object, e As EventArgs) Handles btnShowPassword.Click
+    Private Sub btnShowPassword_Click(sender As Object, e As EventArgs) Handles btnShowPassword.Click
         If showPassword = False Then
             ' An empty string becomes a zero character, which makes the password readable.
             txtPassword.PasswordChar = String.Empty
@@ -106,15 +106,15 @@ Public Class frmSettings
             ' Only the email is escaped, because it is user input.
             Dim param As String = "?tableSuffix=" & frmMain.GetDatabaseTableSuffix() & "&userName=" & System.Uri.EscapeDataString(txtEmail.Text)
             Dim uri As New Uri(apiAddress & "/api/password" & param)
-            Dim request1 As HttpWebRequest = DirectCast(WebRequest.Create(uri), HttpWebRequest)
-            request1.Method = "GET"
+            Dim request As HttpWebRequest = DirectCast(WebRequest.Create(uri), HttpWebRequest)
+            request.Method = "GET"
             Dim resStream As Stream = Nothing
-            Dim reader2 As StreamReader = Nothing
+            Dim reader As StreamReader = Nothing
             Try
-                Dim response As HttpWebResponse = DirectCast(request1.GetResponse(), HttpWebResponse)
+                Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
                 resStream = response.GetResponseStream()
-                reader2 = New StreamReader(resStream)
-                Dim output As String = reader2.ReadToEnd()
+                reader = New StreamReader(resStream)
+                Dim output As String = reader.ReadToEnd()
                 Dim js As New System.Web.Script.Serialization.JavaScriptSerializer()
                 Dim returnStatus As ECatUserUtilities.LogInResponses = js.Deserialize(Of ECatUserUtilities.LogInResponses)(output)
                 ' Any other status shows no message.
@@ -131,9 +131,9 @@ Public Class frmSettings
                     resStream.Close()
                     resStream.Dispose()
                 End If
-                If reader2 IsNot Nothing Then
-                    reader2.Close()
-                    reader2.Dispose()
+                If reader IsNot Nothing Then
+                    reader.Close()
+                    reader.Dispose()
                 End If
 
             End Try

@@ -153,7 +153,7 @@ Public Class StartupJobsTests
                                 settings.SendAnalytics = False
                                 settings.Uid = uid
                             End Sub))
-            Answer = Choose(Function(dialog) dialog.RatioButtonAccept)
+            Answer = Choose(Function(dialog) dialog.RadioButtonAccept)
             Assert.True(PumpUntil(Function() Sql("SELECT COUNT(*) FROM analytics WHERE uid = @p0", uid) = 1))
             settings.Reload()
             Assert.True(settings.SendAnalytics)
