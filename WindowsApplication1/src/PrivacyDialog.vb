@@ -3,9 +3,8 @@ Imports System.Net.Http
 Public Class PrivacyDialog
 
     Private Sub PrivacyDialog_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim v = My.Settings.SendAnalytics
         ' Checking Accept fires its toggle handler, which saves the same value again.
-        If v Then
+        If My.Settings.SendAnalytics Then
             RadioButtonAccept.CheckState = CheckState.Checked
         Else
             RadioButtonDecline.CheckState = CheckState.Checked

@@ -131,8 +131,7 @@ Partial Public Class frmMain
                 ' autoLaunchSuffix. JSON that deserializes to Nothing leaves autoLaunchSettings as
                 ' Nothing.
                 Dim jsonData = .DownloadString($"https://settings-service.example/ecatuserapi/api/settings?autoLaunchSuffix={DatabaseTableSuffix}")
-                Dim settings As AutoLauncherSettings = JsonConvert.DeserializeObject(jsonData, GetType(AutoLauncherSettings))
-                autoLaunchSettings = settings
+                autoLaunchSettings = JsonConvert.DeserializeObject(jsonData, GetType(AutoLauncherSettings))
             End With
         End Using
     End Sub
@@ -206,7 +205,7 @@ Partial Public Class frmMain
         ' saved settings directly, so it must run after the dialog closes.
         If autoLaunchSettings.AllowAnalytics And Not My.Settings.HasSetPrivacy Then
             Dim privacyDialog As New PrivacyDialog()
-            Dim res = privacyDialog.ShowDialog()
+            privacyDialog.ShowDialog()
         End If
 
         InitalizeAnalytics()
@@ -1263,7 +1262,7 @@ Partial Public Class frmMain
             rc.AdvancedSettings8.RedirectSmartCards = False
             rc.AdvancedSettings8.RedirectPorts = True
             rc.AdvancedSettings8.RedirectPrinters = True
-            rc.AdvancedSettings8.ContainerHandledFullScreen = 1I
+            rc.AdvancedSettings8.ContainerHandledFullScreen = 1
             rc.AdvancedSettings8.EnableAutoReconnect = False
             rc.AdvancedSettings8.SmartSizing = True
             ' UseMultimon is on the non-scriptable interface, which is reached through GetOcx
@@ -1329,7 +1328,7 @@ Partial Public Class frmMain
             Timer2.Stop()
             ' A failure here stops the countdown and reopens the settings dialog so the
             ' credentials can be re-entered.
-            Dim res As MsgBoxResult = (MessageBox.Show("Error starting the remote application.  Please check your email and password and try again.  If the problem persists please contact customer support."))
+            MessageBox.Show("Error starting the remote application.  Please check your email and password and try again.  If the problem persists please contact customer support.")
             frmSettings.SetDistributor(distributor)
             frmSettings.ShowDialog()
         End Try
@@ -1341,13 +1340,10 @@ Partial Public Class frmMain
     ''' This reports the disconnect where needed and then closes the form.
     ''' </summary>
     Private Sub rc_OnDisconnected(sender As Object, e As AxMSTSCLib.IMsTscAxEvents_OnDisconnectedEvent) Handles rc.OnDisconnected
-        Dim endTime As Date
-
-        endTime = Now()
         ' startTime is set in AutoUpdaterOnCheckForUpdateEvent after the settings fetch and before
         ' the countdown. The measured time therefore includes the countdown and connection setup,
         ' not just the session.
-        Dim timeBetween As TimeSpan = endTime.Subtract(startTime)
+        Dim timeBetween As TimeSpan = Now().Subtract(startTime)
         ' Reasons 1 and 2 close the form without a report or message. For the other listed
         ' reasons, each branch decides whether to alert support and what to show.
         Select Case e.discReason
@@ -1407,7 +1403,7 @@ Partial Public Class frmMain
     Private Sub rc_OnRemoteProgramResult(sender As Object, e As AxMSTSCLib.IMsTscAxEvents_OnRemoteProgramResultEvent) Handles rc.OnRemoteProgramResult
         ' Any nonzero lError ends the application; zero only hides the form.
         If e.lError <> 0 Then
-            Dim res As MsgBoxResult = (MessageBox.Show("Error starting the remote application.  Please check your email and password and try again.  If the problem persists please contact customer support."))
+            MessageBox.Show("Error starting the remote application.  Please check your email and password and try again.  If the problem persists please contact customer support.")
             Application.Exit()
         Else
             Me.Hide()
@@ -1534,10 +1530,9 @@ Partial Public Class frmMain
         Dim responseStream As Stream = Nothing
         Dim responseStreamReader As StreamReader = Nothing
         Try
-            Dim additional As String = "?dist=" & distributor
             ' With distributor "auto_galsavel" the path is apiAddress &
             ' "/api/rdpsettings?dist=auto_galsavel". The distributor is not URL-encoded.
-            request = WebRequest.Create(String.Format(apiAddress + "/api/rdpsettings{0}", additional))
+            request = WebRequest.Create(apiAddress & "/api/rdpsettings?dist=" & distributor)
             request.Method = "GET"
             response = CType(request.GetResponse(), HttpWebResponse)
             responseStream = response.GetResponseStream()

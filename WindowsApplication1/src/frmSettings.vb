@@ -165,7 +165,7 @@ Public Class frmSettings
 
     Private Sub ButtonPrivacySettings_Click(sender As Object, e As EventArgs) Handles ButtonPrivacySettings.Click
         Dim newPd = New PrivacyDialog
-        Dim result As DialogResult = newPd.ShowDialog
+        newPd.ShowDialog()
     End Sub
 
     Private Sub ButtonPrivacySettings_MouseEnter(sender As Object, e As EventArgs) Handles ButtonPrivacySettings.MouseEnter

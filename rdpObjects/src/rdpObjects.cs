@@ -192,7 +192,7 @@ namespace rdpObjects
 
                 dbCmd = new SqlCommand(sql, dbConn);
                 // A null dist is sent as an empty string, so the parameter always has a value.
-                dbCmd.Parameters.AddWithValue("@dist", (object)dist ?? string.Empty);
+                dbCmd.Parameters.AddWithValue("@dist", dist ?? string.Empty);
                 dbConn.Open();
                 dbReader = dbCmd.ExecuteReader();
                 rdpObject rdp = new rdpObject();
@@ -252,7 +252,7 @@ namespace rdpObjects
                 string sql = "SELECT md_version FROM md_pw WHERE distributor = @dist;";
 
                 dbCmd = new SqlCommand(sql, dbConn);
-                dbCmd.Parameters.AddWithValue("@dist", (object)dist ?? string.Empty);
+                dbCmd.Parameters.AddWithValue("@dist", dist ?? string.Empty);
                 dbConn.Open();
                 return dbCmd.ExecuteScalar()?.ToString();
             }
