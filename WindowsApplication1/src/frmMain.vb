@@ -113,10 +113,10 @@ Partial Public Class frmMain
             ' Try.
             If ex.ToString().ToLower().Contains("internal server error") Then
                 rdpObjects.rdpHelper.SendErrorAlert(ex.Message & "<br/>Distributor = : " & DatabaseTableSuffix & "<br/>User = : " & My.Settings.EmailAddress)
-                MessageBox.Show("There was an error accessing the AutoLauncher Information.  Please contact Northwind Software at 555-0142.")
+                MessageBox.Show("There was an error accessing the AutoLauncher Information.  Please contact Northwind Software at " & UserUtilities.SupportPhoneNumber & ".")
             Else
                 rdpObjects.rdpHelper.SendErrorAlert(ex.Message & "<br/>Distributor = : " & DatabaseTableSuffix & "<br/>User = : " & My.Settings.EmailAddress)
-                MessageBox.Show("There was an error accessing the AutoLauncher.  Please contact Northwind Software at 555-0142.")
+                MessageBox.Show("There was an error accessing the AutoLauncher.  Please contact Northwind Software at " & UserUtilities.SupportPhoneNumber & ".")
             End If
             Close()
         End Try
