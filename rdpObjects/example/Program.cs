@@ -1,7 +1,7 @@
 using System;
 using rdpObjects;
 
-// Calls the library's four jobs for the distributor named on the command line.
+// Calls checkDB_Conn, GetRdpSettings, GetRdpVersion and SendErrorAlert for the distributor named on the command line.
 class Program
 {
     static void Main(string[] args)

@@ -7,7 +7,7 @@ using Xunit;
 
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
 
-// Jobs 20 to 23 through rdpHelper against the stand-ins that stubs/run starts.
+// checkDB_Conn, GetRdpSettings, GetRdpVersion and SendErrorAlert against the stand-ins that stubs/run starts.
 public class RdpHelperTests
 {
     static string MailDir => Path.Combine(Environment.GetEnvironmentVariable("AUTOLAUNCH_STATE") ?? "", "mail");
